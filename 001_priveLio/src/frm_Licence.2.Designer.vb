@@ -1,0 +1,67 @@
+Partial Class frm_Licence
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents txtLicType2 As System.Windows.Forms.TextBox
+    Public WithEvents lblLicType2 As System.Windows.Forms.Label
+    Public WithEvents lblLicModel As System.Windows.Forms.Label
+    Public WithEvents txtLicType3 As System.Windows.Forms.TextBox
+    Public WithEvents cmbLicModel As System.Windows.Forms.ComboBox
+    Friend WithEvents btAboutBox As btAbout.btAboutBox
+    Public WithEvents txtLicType1 As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Public WithEvents txtExecLimit As System.Windows.Forms.TextBox
+    Public WithEvents lblExecLimit As System.Windows.Forms.Label
+    Public WithEvents lblLicType1 As System.Windows.Forms.Label
+    Public WithEvents lblLicType As System.Windows.Forms.Label
+    Public WithEvents cmbLicType As System.Windows.Forms.ComboBox
+    Public WithEvents lblLicType3 As System.Windows.Forms.Label
+    Friend WithEvents grpMatchType As System.Windows.Forms.GroupBox
+    Public WithEvents optMatchType_3 As System.Windows.Forms.RadioButton
+    Public WithEvents optMatchType_5 As System.Windows.Forms.RadioButton
+    Public WithEvents optMatchType_4 As System.Windows.Forms.RadioButton
+    Public WithEvents optMatchType_0 As System.Windows.Forms.RadioButton
+    Public WithEvents optMatchType_2 As System.Windows.Forms.RadioButton
+    Public WithEvents optMatchType_1 As System.Windows.Forms.RadioButton
+    Public WithEvents btnAbout As System.Windows.Forms.Button
+    Friend WithEvents stbStatus As System.Windows.Forms.StatusBar
+    Friend WithEvents lblMaxExecLimit As System.Windows.Forms.Label
+    Public WithEvents btnGenKey As System.Windows.Forms.Button
+    Friend WithEvents grpCreateLicKey As System.Windows.Forms.GroupBox
+    Public WithEvents btnNew As System.Windows.Forms.Button
+    Public WithEvents btnCreateLicFile As System.Windows.Forms.Button
+    Public WithEvents btnLoadKey As System.Windows.Forms.Button
+    Friend WithEvents lblMultiRange As System.Windows.Forms.Label
+    Public WithEvents lblDivi As System.Windows.Forms.Label
+    Public WithEvents lblMulti As System.Windows.Forms.Label
+    Friend WithEvents grpTypeOfKey As System.Windows.Forms.GroupBox
+    Public WithEvents optTypeOfKey_0 As System.Windows.Forms.RadioButton
+    Public WithEvents optTypeOfKey_2 As System.Windows.Forms.RadioButton
+    Public WithEvents optTypeOfKey_1 As System.Windows.Forms.RadioButton
+    Friend WithEvents grpCheckLicKey As System.Windows.Forms.GroupBox
+    Public WithEvents imgTLred As System.Windows.Forms.PictureBox
+    Public WithEvents imgTLgreen As System.Windows.Forms.PictureBox
+    Public WithEvents btnBrand As System.Windows.Forms.Button
+    Public WithEvents btnCheck As System.Windows.Forms.Button
+    Public WithEvents PictureBox1 As System.Windows.Forms.PictureBox
+    Friend WithEvents chkSerialNo As System.Windows.Forms.CheckBox
+    Friend WithEvents lblDiviRange As System.Windows.Forms.Label
+    Public WithEvents lblAppl As System.Windows.Forms.Label
+    Public WithEvents txtDivi As System.Windows.Forms.TextBox
+    Public WithEvents txtMulti As System.Windows.Forms.TextBox
+    Public WithEvents txtExpDate As System.Windows.Forms.TextBox
+    Public WithEvents txtVSN As System.Windows.Forms.TextBox
+    Public WithEvents txtLizenzNr As System.Windows.Forms.TextBox
+    Public WithEvents txtSerienNr As System.Windows.Forms.TextBox
+    Public WithEvents txtCompany As System.Windows.Forms.TextBox
+    Public WithEvents txtUsr As System.Windows.Forms.TextBox
+    Friend WithEvents OpenFileDialog1 As System.Windows.Forms.OpenFileDialog
+    Public WithEvents cmbAppl As System.Windows.Forms.ComboBox
+    Friend WithEvents lblMaxChar1 As System.Windows.Forms.Label
+    Friend WithEvents lblMaxChar2 As System.Windows.Forms.Label
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Public WithEvents cmbApplVersion As System.Windows.Forms.ComboBox
+    Public WithEvents btnHelp As System.Windows.Forms.Button
+
+End Class

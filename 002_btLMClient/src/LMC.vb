@@ -740,7 +740,6 @@ Public Class LMC
         Dim tPlatformID As Short ' needed for determining the OS type 
         Dim tPlatformDesc As String = "" ' needed for determining the OS type 
         Dim tMajorVersion As Short ' needed for determining the OS type 
-        Dim tPhysMem As Integer ' physical Memory in KB
 
         Dim sys As New Systeem
         Dim oVolInfo As New VolInfo
@@ -769,7 +768,7 @@ Public Class LMC
         mUser = sys.UserName
         If mLicenceType = "" Then mLicenceType = 0
         If mMatchType = "" Then mMatchType = 0
-        sys.WinVer(tPlatformID, tMajorVersion, tPlatformDesc)
+        sys.WinVersion(tPlatformID, tMajorVersion, tPlatformDesc)
         If tPlatformDesc = "Windows 7" Or
            tPlatformDesc = "Windows Vista" Or
            tPlatformDesc = "Windows XP" Or
@@ -796,7 +795,6 @@ Public Class LMC
         Else
             mCompany = Company
         End If
-        sys.SystemInfo(0, 0, 0, tPhysMem)
         WriteLicenceFile(mApplName, mApplVersion, mUser, mCompany, mSerialNo, mExpDate, mExecLimit, mLicenceType,
                          mMatchType, mVolSerialNo, mLizenzNr, mOEMType, mIPaddr, mServerName, mIDD, mUseLicServer,
                          mLicNumLicences, mLicModel, mLicType, mLicType1, mLicType2, mLicType3)
@@ -912,6 +910,10 @@ Public Class LMC
                 Else
                     ChDir("C:\")
                 End If
+            ElseIf DirTemp = "" Then ' ohne Laufwerksbuchstaben (/..., \\Server\Freigabe\..., relativ): beim Wurzelverzeichnis beginnen
+                DirTemp = Path.GetPathRoot(Path.GetFullPath(PathName))
+                PathName = Mid(Path.GetFullPath(PathName), Len(DirTemp) + 1).TrimStart(Path.DirectorySeparatorChar)
+                ChDir(DirTemp)
             End If
             ' Teildirectory isolieren und anlegen
             If DirTemp <> "" Then

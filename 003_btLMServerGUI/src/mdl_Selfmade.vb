@@ -56,7 +56,7 @@ Module mdl_Selfmade
 
     Public Sub PutKeyInSYSDirect(ByRef sName As String, ByRef KName As String, ByRef Def As String, ByRef Datei As String)
         Dim API2 As New INIhelper
-        API2.WriteIniValue(sName, KName, Def.Trim, Datei)
+        API2.WriteIniValue(sName, KName, Trim(Def), Datei)
     End Sub
 
 End Module

@@ -26,7 +26,7 @@ Partial Public Class frm_Licence
     Public WithEvents lblNumberLicences As System.Windows.Forms.Label
     Public WithEvents cmbLicFileCount As System.Windows.Forms.ComboBox
 
-    Private Sub frm_Licence_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+    Private Sub frm_Licence_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
         Dim iCount As Short
         Try
             Dim clsSelfMadeClass As New cls_SelfmadeClass
@@ -70,7 +70,7 @@ Partial Public Class frm_Licence
             ' cmbLanguage.SelectedItem for localized text.
             LoadLanguageData()
             btnApplyLanguage_Click(eventSender, eventArgs)
-            ' Nothing else in this method assigns lmc, yet it is read right after this call.
+            lmc = New btLMClient.LMC
             CheckVersion(Me, lmc)
 
             If lmc.UseLicServer = False Then
@@ -147,7 +147,7 @@ Partial Public Class frm_Licence
         End Try
     End Sub
 
-    Private Sub frmLicence_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub frmLicence_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Closing is always cancelled here, and what happens next is left to cmdExit_Click.
         e.Cancel = True
         cmdExit_Click(sender, e)

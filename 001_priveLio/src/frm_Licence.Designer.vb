@@ -1343,7 +1343,7 @@ Partial Class frm_Licence
 		'
 		Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
 		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-		Me.ClientSize = New System.Drawing.Size(672, 452)
+		Me.ClientSize = New System.Drawing.Size(672, 514)
 		Me.Controls.Add(Me.btAboutBox)
 		Me.Controls.Add(Me.TabControl1)
 		Me.Controls.Add(Me.stbStatus)

@@ -224,7 +224,7 @@ Partial Public Class frm_Licence
 			Exit Sub
 		End If
 
-		If Trim(cmbApplVersion.Text) = "" Or Trim(cmbApplVersion.Text) = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message13", Lang.CultureInfo) Then
+		If Trim(cmbApplVersion.Text) = "" Or Trim(cmbApplVersion.Text) = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message14", Lang.CultureInfo) Then
 			MsgBox(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message9", Lang.CultureInfo), MsgBoxStyle.Exclamation)
 			Exit Sub
 		End If

@@ -231,10 +231,10 @@ Module modLicGen
 
         Dim strPath As String
 
-        ' Keeps everything before the first "\bin" in the startup path, e.g.
-        ' "C:\Tools\LicGen\bin\Release" gives "C:\Tools\LicGen". Without a "\bin" part InStr
+        ' Keeps everything before the first directory separator plus "bin" in the startup path, e.g.
+        ' "C:\Tools\LicGen\bin\Release" gives "C:\Tools\LicGen". Without such a part InStr
         ' returns 0, Left$ gets a length of -1 and throws ArgumentException.
-        strPath = Microsoft.VisualBasic.Left$(Application.StartupPath, InStr(Application.StartupPath, "\bin") - 1)
+        strPath = Microsoft.VisualBasic.Left$(Application.StartupPath, InStr(Application.StartupPath, System.IO.Path.DirectorySeparatorChar & "bin") - 1)
 
         Return strPath
 

@@ -14,19 +14,21 @@ Public Class Systeem
         <VBFixedString(128), System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValTStr, SizeConst:=128)> Dim szCSDVersion As String
     End Structure
     ''' <summary>
-    ''' The layout must match the native MEMORYSTATUS: eight 32-bit fields in this order.
+    ''' The layout must match the native MEMORYSTATUSEX: two 32-bit fields, then seven 64-bit
+    ''' fields in this order.
     ''' </summary>
     Private Structure MEMORYSTATUS
         Dim dwLength As Integer
         Dim dwMemoryLoad As Integer
-        Dim dwTotalPhys As Integer
-        Dim dwAvailPhys As Integer
-        Dim dwTotalPageFile As Integer
-        Dim dwAvailPageFile As Integer
-        Dim dwTotalVirtual As Integer
-        Dim dwAvailVirtual As Integer
+        Dim dwTotalPhys As Long
+        Dim dwAvailPhys As Long
+        Dim dwTotalPageFile As Long
+        Dim dwAvailPageFile As Long
+        Dim dwTotalVirtual As Long
+        Dim dwAvailVirtual As Long
+        Dim dwAvailExtendedVirtual As Long
     End Structure
-    Private Declare Sub apiMemStatus Lib "kernel32" Alias "GlobalMemoryStatus" (ByRef lpBuffer As MEMORYSTATUS)
+    Private Declare Sub apiMemStatus Lib "kernel32" Alias "GlobalMemoryStatusEx" (ByRef lpBuffer As MEMORYSTATUS)
     Private Declare Function apiGetVersion Lib "kernel32" Alias "GetVersionExA" (ByRef lpVersionInformation As OSVERSIONINFO) As Integer
     Private Declare Function apiKeyboardType Lib "user32" Alias "GetKeyboardType" (ByVal nTypeFlag As Integer) As Integer
 
@@ -35,7 +37,7 @@ Public Class Systeem
     ''' skipped. With no match, both ByRef values stay as the caller passed them. With duplicate
     ''' labels, the last matching drive wins.
     ''' </summary>
-    Public Sub DriveInfo(strRoot As String, ByRef lngTotalSpace As Integer, ByRef lngFreeSpace As Integer)
+    Public Sub DriveInfo(strRoot As String, ByRef lngTotalSpace As Long, ByRef lngFreeSpace As Long)
         Dim allDrives() As DriveInfo = IO.DriveInfo.GetDrives()
 
         For Each d As DriveInfo In allDrives
@@ -114,10 +116,11 @@ Public Class Systeem
         Dim intPart As Short, intCount As Short, intPosition As Integer
 
         If Len(lngNumber) > 3 Then
-            intPart = Len(CStr(lngNumber)) \ 3
-            ' When the digit count is an exact multiple of three, one fewer group is split off, so
-            ' no leading dot appears. For example, six digits give one group, not two.
-            If intPart = Len(CStr(lngNumber)) / 3 Then intPart = intPart - 1
+            intPart = Len(CStr(lngNumber).TrimStart("-"c)) \ 3
+            ' When the digit count (a minus sign aside) is an exact multiple of three, one fewer
+            ' group is split off, so no leading dot appears. For example, six digits give one
+            ' group, not two.
+            If intPart = Len(CStr(lngNumber).TrimStart("-"c)) / 3 Then intPart = intPart - 1
 
             For intCount = 0 To intPart - 1
                 strTemp = "." & Mid(lngNumber, Len(CStr(lngNumber)) - ((intCount * 3) + 2), 3) & strNumeric
@@ -125,7 +128,7 @@ Public Class Systeem
             Next
 
             ' After the loop, intCount equals the number of groups split off, so this is the count
-            ' of leading digits. For 1234567: 7 - (3 + 2) - 1 = 1, giving "1".
+            ' of leading characters, digits and sign. For 1234567: 7 - (3 + 2) - 1 = 1, giving "1".
             intPosition = Len(CStr(lngNumber)) - (((intCount - 1) * 3) + 2) - 1
             strTemp = Left(lngNumber, intPosition) & strNumeric
         Else
@@ -138,7 +141,7 @@ Public Class Systeem
     ''' <summary>
     ''' Returns 0 when no ready drive has the label strRoot.
     ''' </summary>
-    Public Function FastDiskSpace(strRoot As String) As Integer
+    Public Function FastDiskSpace(strRoot As String) As Long
         Dim allDrives() As DriveInfo = IO.DriveInfo.GetDrives()
 
         FastDiskSpace = 0
@@ -156,9 +159,9 @@ Public Class Systeem
     Public Sub FreeMemory(ByRef btePercentUsed As Byte, ByRef lngTotalRam As Integer, ByRef lngFreeRam As Integer)
         Dim MemStat As MEMORYSTATUS
 
-        ' Eight 4-byte fields make 32 bytes, which is the size GlobalMemoryStatus expects in
-        ' dwLength.
-        MemStat.dwLength = 32
+        ' Two 4-byte and seven 8-byte fields make 64 bytes, which is the size GlobalMemoryStatusEx
+        ' expects in dwLength.
+        MemStat.dwLength = 64
         Call apiMemStatus(MemStat)
         btePercentUsed = MemStat.dwMemoryLoad
         ' Divides bytes by 1024 to report kilobytes. For example, 8388608 bytes becomes 8192.
@@ -195,14 +198,14 @@ Public Class Systeem
         objWMIService = GetObject("WinMgmts:")
 
         ' Only the first processor instance is read. strProcessor is assigned only for the three
-        ' listed codes and otherwise keeps the caller's value.
+        ' listed processor family codes and otherwise keeps the caller's value.
         For Each objProcessor In objWMIService.instancesof("Win32_Processor")
             lngActiveProcessor = objProcessor.CpuStatus
 
-            Select Case objProcessor.ProcessorType
-                Case 386 : strProcessor = "80386"
-                Case 486 : strProcessor = "80486"
-                Case 586 : strProcessor = "Intel Pentium"
+            Select Case objProcessor.Family
+                Case 5 : strProcessor = "80386"
+                Case 6 : strProcessor = "80486"
+                Case 11 : strProcessor = "Intel Pentium"
             End Select
 
             Exit For

@@ -150,4 +150,17 @@ Public Class LMCTests
         Assert.True(Directory.Exists(Path.Combine(Folder, "a", "b", "c")))
         Assert.False(Directory.Exists(Path.Combine(Folder, "a", "b", "c", "Licence.INI")))
     End Sub
+
+    <Fact>
+    Public Sub SysteemGivesTheSizesOfADriveAbove2GB()
+        ' The drive of the temp folder (here the root file system, over 2 GB), found by its label.
+        Dim Drive As New DriveInfo(Path.GetPathRoot(Folder))
+        Assert.True(Drive.TotalSize > Integer.MaxValue)
+        Dim Total As Long, Free As Long
+        Dim sys As New Systeem
+        sys.DriveInfo(Drive.VolumeLabel, Total, Free)
+        Assert.Equal(Drive.TotalSize, Total)
+        Assert.True(Free > 0)
+        Assert.True(sys.FastDiskSpace(Drive.VolumeLabel) > 0)
+    End Sub
 End Class

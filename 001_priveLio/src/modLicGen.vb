@@ -323,8 +323,9 @@ Module modLicGen
         End If
 
         ' The help file is searched first in the doc folder below HOMEPath, then in each PATH
-        ' directory.
-        blnFileExists = IO.File.Exists(strPath & "doc" & System.IO.Path.DirectorySeparatorChar & strFilename)
+        ' directory. strPath is left at the folder that holds the file.
+        strPath = strPath & "doc" & System.IO.Path.DirectorySeparatorChar
+        blnFileExists = IO.File.Exists(strPath & strFilename)
 
         If blnFileExists = False Then
             strEnviron = Environ("PATH")
@@ -349,7 +350,7 @@ Module modLicGen
         End If
 
         If blnFileExists = True Then
-            HelpFilePath = strPath & "doc" & System.IO.Path.DirectorySeparatorChar & strFilename
+            HelpFilePath = strPath & strFilename
         End If
 
         Return blnFileExists

@@ -937,18 +937,19 @@ Public Class LMC
     Public Function KeepAliveCheck(ByVal strTCP As String, ByVal intTimeout As Integer) As String
         Try
 
-            Dim p As Ping = New Ping()
-            Dim pr As PingReply = p.Send(strTCP, intTimeout)
-            Dim MS As Integer = CInt(pr.RoundtripTime)
+            Using p As Ping = New Ping()
+                Dim pr As PingReply = p.Send(strTCP, intTimeout)
+                Dim MS As Integer = CInt(pr.RoundtripTime)
 
-            Select Case pr.Status
-                Case System.Net.NetworkInformation.IPStatus.TimedOut
-                    Return pr.Status.ToString
-                Case System.Net.NetworkInformation.IPStatus.Success
-                    Return "Success"
-                Case Else
-                    Return pr.Status.ToString
-            End Select
+                Select Case pr.Status
+                    Case System.Net.NetworkInformation.IPStatus.TimedOut
+                        Return pr.Status.ToString
+                    Case System.Net.NetworkInformation.IPStatus.Success
+                        Return "Success"
+                    Case Else
+                        Return pr.Status.ToString
+                End Select
+            End Using
 
         Catch ex As Exception
             Return ex.Message

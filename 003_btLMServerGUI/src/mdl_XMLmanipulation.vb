@@ -137,9 +137,8 @@ Module mdl_XMLmanipulation
                     ' ReadXMLattribute filters on exactly this shape.
                     node.AppendChild(root)
                 Next
-                ' Only the increment of pos matters, and the Math.Min result is discarded. pos
-                ' selects the string collection for the next Licence node.
-                Math.Min(System.Threading.Interlocked.Increment(pos), pos - 1)
+                ' pos selects the string collection for the next Licence node.
+                pos += 1
             Next
             doc.Save(xmlFile)
         Catch ex As Exception

@@ -33,7 +33,7 @@ Module mdl_Selfmade
     End Function
 
     Public Sub SucheKeyInSYSDirect(ByRef sName As String, ByRef KName As String, ByRef SuchKeyValue() As String, ByRef Datei As String)
-        For SuchKeyValueAnzahl = 1 To 400
+        For SuchKeyValueAnzahl = 1 To MaxNoOfAttr
             SuchKeyValue(SuchKeyValueAnzahl) = ""
         Next
         Dim API2 As New INIhelper
@@ -44,12 +44,12 @@ Module mdl_Selfmade
         ' The module-wide counter serves as loop variable and ends at 401. The array needs indexes
         ' up to 400, as arrays sized MaxNoOfAttr have. Keys KName1 to KName400 fill slots 1 to
         ' 400, and slot 0 stays untouched.
-        For SuchKeyValueAnzahl = 1 To 400
+        For SuchKeyValueAnzahl = 1 To MaxNoOfAttr
             SuchKeyValue(SuchKeyValueAnzahl) = ""
         Next
         Dim API2 As New INIhelper
         '' 1 Based Array!
-        For SuchKeyValueAnzahl = 1 To 400
+        For SuchKeyValueAnzahl = 1 To MaxNoOfAttr
             SuchKeyValue(SuchKeyValueAnzahl) = API2.ReadIniValue(sName, KName & SuchKeyValueAnzahl, Datei)
         Next
     End Sub

@@ -17,7 +17,7 @@ Public Class Systeem
     ''' The layout must match the native MEMORYSTATUSEX: two 32-bit fields, then seven 64-bit
     ''' fields in this order.
     ''' </summary>
-    Private Structure MEMORYSTATUS
+    Private Structure MEMORYSTATUSEX
         Dim dwLength As Integer
         Dim dwMemoryLoad As Integer
         Dim dwTotalPhys As Long
@@ -28,7 +28,7 @@ Public Class Systeem
         Dim dwAvailVirtual As Long
         Dim dwAvailExtendedVirtual As Long
     End Structure
-    Private Declare Sub apiMemStatus Lib "kernel32" Alias "GlobalMemoryStatusEx" (ByRef lpBuffer As MEMORYSTATUS)
+    Private Declare Sub apiMemStatus Lib "kernel32" Alias "GlobalMemoryStatusEx" (ByRef lpBuffer As MEMORYSTATUSEX)
     Private Declare Function apiGetVersion Lib "kernel32" Alias "GetVersionExA" (ByRef lpVersionInformation As OSVERSIONINFO) As Integer
     Private Declare Function apiKeyboardType Lib "user32" Alias "GetKeyboardType" (ByVal nTypeFlag As Integer) As Integer
 
@@ -157,7 +157,7 @@ Public Class Systeem
     End Function
 
     Public Sub FreeMemory(ByRef btePercentUsed As Byte, ByRef lngTotalRam As Integer, ByRef lngFreeRam As Integer)
-        Dim MemStat As MEMORYSTATUS
+        Dim MemStat As MEMORYSTATUSEX
 
         ' Two 4-byte and seven 8-byte fields make 64 bytes, which is the size GlobalMemoryStatusEx
         ' expects in dwLength.
@@ -311,9 +311,9 @@ Public Class Systeem
         intMinor = 0
 
         Try
-            Dim wmiukevar As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_OperatingSystem")
+            Dim searcher As System.Management.ManagementObjectSearcher = New System.Management.ManagementObjectSearcher("root\CIMV2", "SELECT * FROM Win32_OperatingSystem")
 
-            For Each wmitem As System.Management.ManagementObject In wmiukevar.Get
+            For Each wmitem As System.Management.ManagementObject In searcher.Get
                 ' A version such as "10.0.19045" yields major 10 and minor 0. If there is more
                 ' than one instance, the last one wins.
                 strVersion = wmitem("Version").ToString()

@@ -103,8 +103,6 @@ Public Class Systeem
                 End If
             End If
         Next
-
-        Exit Function
     End Function
 
     ''' <summary>
@@ -218,8 +216,6 @@ Public Class Systeem
         Else
             TempDir = Path.GetTempPath
         End If
-
-        Exit Function
     End Function
 
     Public Function SystemDir() As String
@@ -228,8 +224,6 @@ Public Class Systeem
         Else
             SystemDir = System.Environment.GetFolderPath(System.Environment.SpecialFolder.System)
         End If
-
-        Exit Function
     End Function
 
     Public Function ComputerName() As String
@@ -238,8 +232,6 @@ Public Class Systeem
         Else
             ComputerName = System.Environment.MachineName
         End If
-
-        Exit Function
     End Function
 
     Public Function UserName() As String
@@ -248,8 +240,6 @@ Public Class Systeem
         Else
             UserName = System.Environment.UserName
         End If
-
-        Exit Function
     End Function
 
     ''' <summary>
@@ -257,11 +247,8 @@ Public Class Systeem
     ''' queried as DeviceID "C:".
     ''' </summary>
     Public Function SerialNumber(strRoot As String) As String
-        Dim strDriveLetter As String
-        strDriveLetter = strRoot
-
         ' Get() loads the WMI properties before VolumeSerialNumber is read from the indexer.
-        Dim diskobj As New System.Management.ManagementObject("Win32_LogicalDisk.DeviceID=""" & strDriveLetter & ":""")
+        Dim diskobj As New System.Management.ManagementObject("Win32_LogicalDisk.DeviceID=""" & strRoot & ":""")
         diskobj.Get()
 
         SerialNumber = diskobj("VolumeSerialNumber").ToString
@@ -296,8 +283,6 @@ Public Class Systeem
         Else
             WinDirectory = System.Environment.GetFolderPath(System.Environment.SpecialFolder.Windows)
         End If
-
-        Exit Function
     End Function
 
     ''' <summary>

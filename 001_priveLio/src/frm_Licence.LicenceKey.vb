@@ -369,7 +369,7 @@ Partial Public Class frm_Licence
 		ClearFields()
 	End Sub
 
-	Private Sub optTypeOfKey2(ByVal eventSender As Object, ByVal Index As Short)
+	Private Sub optTypeOfKey_CheckedChanged(ByVal eventSender As Object, ByVal Index As Short)
 
 		Dim cls_inihelper As New cls_SelfmadeClass
 
@@ -404,15 +404,15 @@ Partial Public Class frm_Licence
 	End Sub
 
 	Private Sub optTypeOfKey_0_CheckedChanged(sender As Object, e As EventArgs) Handles optTypeOfKey_0.CheckedChanged
-		Call optTypeOfKey2(sender, 0)
+		Call optTypeOfKey_CheckedChanged(sender, 0)
 	End Sub
 
 	Private Sub optTypeOfKey_1_CheckedChanged(sender As Object, e As EventArgs) Handles optTypeOfKey_1.CheckedChanged
-		Call optTypeOfKey2(sender, 1)
+		Call optTypeOfKey_CheckedChanged(sender, 1)
 	End Sub
 
 	Private Sub optTypeOfKey_2_CheckedChanged(sender As Object, e As EventArgs) Handles optTypeOfKey_2.CheckedChanged
-		Call optTypeOfKey2(sender, 2)
+		Call optTypeOfKey_CheckedChanged(sender, 2)
 	End Sub
 
 

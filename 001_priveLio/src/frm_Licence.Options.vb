@@ -175,7 +175,7 @@ Partial Public Class frm_Licence
     ''' One handler serves all six match-type buttons. It runs for each button whose state changes,
     ''' including the one being unchecked.
     ''' </summary>
-    Private Sub optMatchType_0_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optMatchType_3.CheckedChanged, optMatchType_5.CheckedChanged, optMatchType_4.CheckedChanged, optMatchType_0.CheckedChanged, optMatchType_2.CheckedChanged, optMatchType_1.CheckedChanged
+    Private Sub optMatchType_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optMatchType_3.CheckedChanged, optMatchType_5.CheckedChanged, optMatchType_4.CheckedChanged, optMatchType_0.CheckedChanged, optMatchType_2.CheckedChanged, optMatchType_1.CheckedChanged
         lblVSN.Text = sender.text
         ' Only match type 0 works without a VSN value.
         If optMatchType_0.Checked Then

@@ -147,8 +147,7 @@ Partial Public Class frm_Licence
 	End Sub
 
 	Private Sub btnLicServerReConnect_Click(sender As Object, e As EventArgs) Handles btnLicServerReConnect.Click
-		Dim bret As Boolean
-		bret = lmc.Reconnect2LicenceServer()
+		lmc.Reconnect2LicenceServer()
 	End Sub
 
 	Private Sub cmdHelp_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnHelp.Click
@@ -167,7 +166,7 @@ Partial Public Class frm_Licence
 		' The Message13 placeholder counts as no application chosen.
 		If cmbAppl.Text = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message13", Lang.CultureInfo) Or _
 			Trim(cmbAppl.Text) = "" Then
-			ErrorProvider1.SetError(cmbAppl, CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message13", Lang.CultureInfo)))
+			ErrorProvider1.SetError(cmbAppl, cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message13", Lang.CultureInfo))
 			Exit Sub
 		End If
 
@@ -327,28 +326,28 @@ Partial Public Class frm_Licence
 
 				' Status codes 0 to 3 set the traffic light; any other GenRet leaves the status
 				' bar and lights as they were.
-				Msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message4", Lang.CultureInfo))
+				Msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message4", Lang.CultureInfo)
 				stbStatus.Text = Msg
 				imgTLred.Visible = False
 				imgTLgreen.Visible = True
 
 			ElseIf func = 1 And GenRet = 1 Then
 
-				Msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message5", Lang.CultureInfo))
+				Msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message5", Lang.CultureInfo)
 				stbStatus.Text = Msg
 				imgTLred.Visible = True
 				imgTLgreen.Visible = False
 
 			ElseIf func = 1 And GenRet = 2 Then
 
-				Msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message6", Lang.CultureInfo))
+				Msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message6", Lang.CultureInfo)
 				stbStatus.Text = Msg
 				imgTLred.Visible = True
 				imgTLgreen.Visible = False
 
 			ElseIf func = 1 And GenRet = 3 Then
 
-				Msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message7", Lang.CultureInfo))
+				Msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message7", Lang.CultureInfo)
 				stbStatus.Text = Msg
 				imgTLred.Visible = True
 				imgTLgreen.Visible = False
@@ -370,8 +369,6 @@ Partial Public Class frm_Licence
 	End Sub
 
 	Private Sub optTypeOfKey_CheckedChanged(ByVal eventSender As Object, ByVal Index As Short)
-
-		Dim cls_inihelper As New cls_SelfmadeClass
 
 		' CheckedChanged fires for the button losing the check as well as the one gaining it; only
 		' the checked one updates the fields.
@@ -455,7 +452,7 @@ Partial Public Class frm_Licence
 
 		If cmbAppl.Text = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message13", Lang.CultureInfo) Then Exit Sub
 
-		ApplName = CStr(cmbAppl.Text)
+		ApplName = cmbAppl.Text
 
 		cmbApplVersion.Items.Clear()
 		' The version list is rebuilt from scratch, headed by the Message14 prompt.

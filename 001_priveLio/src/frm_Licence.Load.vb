@@ -1,4 +1,3 @@
-Imports btINIhelper.mdl_INIhelper
 Imports System.Globalization
 Imports btLogging
 Partial Public Class frm_Licence

@@ -21,7 +21,7 @@ Partial Public Class frm_Licence
         ApplVersion = cmbApplVersion.Text
         ' Fills SuchKeyValue with the entries of the "<ApplName> VersionNo" key, read from the INI
         ' file.
-        Call cls_Reg.SucheKeyInSYS((ApplName & " " & "VersionNo"), ("VersionNo"), SuchKeyValue, INIfile)
+        Call cls_Reg.SucheKeyInSYS(ApplName & " VersionNo", "VersionNo", SuchKeyValue, INIfile)
 
         ' Entries start at index 1 and end at the first empty one. Each has the form
         ' "name|multiplier|divisor", so "Version 1.2|3|7" gives Factor1 = 3 and Factor2 = 7.
@@ -70,7 +70,7 @@ Partial Public Class frm_Licence
         cif = CType(cmbLanguage.SelectedItem, cls_CultureInfoDisplayItem)
         ' The checkbox state is saved as "True" or "False" on every change, including changes made
         ' in code.
-        Call cls_Reg.PutKeyInSYSDirect("General", ("VersionNoEqSerialNo"), CStr(chkSerialNo.Checked), INIfile)
+        Call cls_Reg.PutKeyInSYSDirect("General", "VersionNoEqSerialNo", CStr(chkSerialNo.Checked), INIfile)
 
         If chkSerialNo.Checked = True And cmbApplVersion.Text <> cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message14", cif.CultureInfo) Then
             txtSerienNr.Text = cmbApplVersion.Text
@@ -119,7 +119,7 @@ Partial Public Class frm_Licence
         ' The type list is rebuilt from the chosen model. The Message16 text is left as a
         ' placeholder until a type is picked.
         cmbLicType.Items.Clear()
-        cmbLicType.Text = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message16", cif.CultureInfo))
+        cmbLicType.Text = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "Message16", cif.CultureInfo)
 
         If cmbLicModel.Text = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "LicModel1", cif.CultureInfo) Then
             cmbLicType.Items.AddRange(New Object() {cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "LicType1", cif.CultureInfo),
@@ -208,7 +208,7 @@ Partial Public Class frm_Licence
 
         ' Switching server use resets the licence count and returns the model to LicModel1.
         cmbNumOfLicences.Text = "1"
-        cmbLicModel.Text = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "LicModel1", cif.CultureInfo))
+        cmbLicModel.Text = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(Me, "LicModel1", cif.CultureInfo)
         ' The handler is called directly, so the type list is rebuilt even if setting Text raises
         ' no selection change.
         Call cmbLicModel_SelectedIndexChanged(sender, e)

@@ -53,7 +53,7 @@ Module modLicGen
             .optMatchType_0.Checked = True
             .cmbAppl.Items.Clear()
             .cmbAppl.Items.Add(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message13", objCultureInfoDisplayItem.CultureInfo))
-            .cmbAppl.Text = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message13", objCultureInfoDisplayItem.CultureInfo))
+            .cmbAppl.Text = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message13", objCultureInfoDisplayItem.CultureInfo)
             objSelfmadeClass.SucheKeyInSYS("Application", "Application", SuchKeyValue, INIfile)
             ' Entries are read from index 1 and stop at the first empty one, so index 0 and
             ' anything after a gap are ignored.
@@ -63,15 +63,15 @@ Module modLicGen
             Next
             .cmbApplVersion.Items.Clear()
             .cmbApplVersion.Items.Add(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message14", objCultureInfoDisplayItem.CultureInfo))
-            .cmbApplVersion.Text = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message14", objCultureInfoDisplayItem.CultureInfo))
+            .cmbApplVersion.Text = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message14", objCultureInfoDisplayItem.CultureInfo)
             .txtMulti.Text = ""
             .txtDivi.Text = ""
             .chkUseLicenceServer.Checked = False
             .grpLicServerConfig.Enabled = False
             .cmbNumOfLicences.Text = "1"
-            .cmbLicModel.Text = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "LicModel1", objCultureInfoDisplayItem.CultureInfo))
+            .cmbLicModel.Text = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "LicModel1", objCultureInfoDisplayItem.CultureInfo)
             .cmbLicType.Items.Clear()
-            .cmbLicType.Text = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message13", objCultureInfoDisplayItem.CultureInfo))
+            .cmbLicType.Text = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message13", objCultureInfoDisplayItem.CultureInfo)
             HideLicTypes()
             .imgTLred.Visible = False
             .imgTLgreen.Visible = False
@@ -139,7 +139,7 @@ Module modLicGen
                     ' nothing is loaded, the form is reset and the status bar shows the reason.
                     If SuchKeyValue(1) = "<Section not found!>" Then
                         ClearFields()
-                        Msg = CStr(cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message17", objCultureInfoDisplayItem.CultureInfo))
+                        Msg = cls_FormLanguageSwitchSingleton.Instance.GetMessageInfo(frm_Licence, "Message17", objCultureInfoDisplayItem.CultureInfo)
                         .stbStatus.Text = Msg
                         Exit Sub
                     Else
@@ -303,7 +303,7 @@ Module modLicGen
 
         Dim strPath As String
         Dim strEnviron As String
-        Dim lngPos As String
+        Dim lngPos As Integer
         Dim blnFileExists As Boolean
 
         Dim strFilename As String
@@ -459,8 +459,7 @@ Module modLicGen
 
 ERROR_HANDLER:
 
-        Dim intAnswer As MsgBoxResult
-        intAnswer = MsgBox("ERROR #" & Str(Err.Number) & " : " & ErrorToString() & vbCrLf & "Please exit and try again.", MsgBoxStyle.OkOnly)
+        MsgBox("ERROR #" & Str(Err.Number) & " : " & ErrorToString() & vbCrLf & "Please exit and try again.", MsgBoxStyle.OkOnly)
     End Sub
 
 #End Region

@@ -905,7 +905,7 @@ Public Class LMC
             If InStr(PathName, ":") > 0 Then
                 DirTemp = Left(PathName, InStr(PathName, ":") + 1)
                 PathName = Mid(PathName, InStr(PathName, ":" & Path.DirectorySeparatorChar) + 2)
-                If Directory.Exists(CStr(DirTemp)) Then
+                If Directory.Exists(DirTemp) Then
                     ChDir(DirTemp)
                 Else
                     ChDir("C:\")
@@ -918,17 +918,17 @@ Public Class LMC
             ' Teildirectory isolieren und anlegen
             If DirTemp <> "" Then
                 If InStr(PathName, CStr(Path.DirectorySeparatorChar)) > 0 Then
-                    DirTemp = Left(PathName, CInt(InStr(PathName, CStr(Path.DirectorySeparatorChar))) - 1)
-                    PathName = Mid(PathName, CInt(InStr(PathName, CStr(Path.DirectorySeparatorChar))) + 1)
+                    DirTemp = Left(PathName, InStr(PathName, CStr(Path.DirectorySeparatorChar)) - 1)
+                    PathName = Mid(PathName, InStr(PathName, CStr(Path.DirectorySeparatorChar)) + 1)
                 Else
                     DirTemp = PathName
                     PathName = "" ' Ende der Directory-Struktur erreicht
                 End If
-                If Directory.Exists(CStr(DirTemp)) Then
-                    ChDir(CStr(DirTemp))
+                If Directory.Exists(DirTemp) Then
+                    ChDir(DirTemp)
                 Else
-                    MkDir(CStr(DirTemp))
-                    ChDir(CStr(DirTemp))
+                    MkDir(DirTemp)
+                    ChDir(DirTemp)
                 End If
             End If
         Loop
@@ -939,7 +939,6 @@ Public Class LMC
 
             Using p As Ping = New Ping()
                 Dim pr As PingReply = p.Send(strTCP, intTimeout)
-                Dim MS As Integer = CInt(pr.RoundtripTime)
 
                 Select Case pr.Status
                     Case System.Net.NetworkInformation.IPStatus.TimedOut
@@ -962,7 +961,6 @@ Public Class LMC
 
     Public Sub UpdateUI(ByVal bytes() As Byte, ByVal dataChannel As Byte)
         If lat.HandleIncomingBytes(bytes, dataChannel, -1, New Byte() {100, 100}) Then Return
-        Dim sendsystemmessage As Boolean = False
         If dataChannel < 251 Then
             ' < 251 is a text message
             If bytes.Length < 65535 Then
